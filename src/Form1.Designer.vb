@@ -1,0 +1,49 @@
+Partial Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents sBtn1 As System.Windows.Forms.Button
+    Friend WithEvents sBtn2 As System.Windows.Forms.Button
+    Friend WithEvents sBtn3 As System.Windows.Forms.Button
+    Friend WithEvents sBtn4 As System.Windows.Forms.Button
+    Friend WithEvents sBtn5 As System.Windows.Forms.Button
+    Friend WithEvents sBtn6 As System.Windows.Forms.Button
+    Friend WithEvents sBtn7 As System.Windows.Forms.Button
+    Friend WithEvents sBtn8 As System.Windows.Forms.Button
+    Friend WithEvents sBtn9 As System.Windows.Forms.Button
+    Friend WithEvents sBtn10 As System.Windows.Forms.Button
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
+    Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Button21 As System.Windows.Forms.Button
+    Friend WithEvents sBtn11 As System.Windows.Forms.Button
+    Friend WithEvents sBtn12 As System.Windows.Forms.Button
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
+    Friend WithEvents pbtn10 As System.Windows.Forms.Button
+    Friend WithEvents pbtn9 As System.Windows.Forms.Button
+    Friend WithEvents pbtn8 As System.Windows.Forms.Button
+    Friend WithEvents pbtn7 As System.Windows.Forms.Button
+    Friend WithEvents pbtn6 As System.Windows.Forms.Button
+    Friend WithEvents pbtn5 As System.Windows.Forms.Button
+    Friend WithEvents pbtn4 As System.Windows.Forms.Button
+    Friend WithEvents pbtn3 As System.Windows.Forms.Button
+    Friend WithEvents pbtn2 As System.Windows.Forms.Button
+    Friend WithEvents pbtn1 As System.Windows.Forms.Button
+    Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
+    Friend WithEvents PictureBox3 As System.Windows.Forms.PictureBox
+    Friend WithEvents TextBox2 As System.Windows.Forms.TextBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents TextBox3 As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents TextBox4 As System.Windows.Forms.TextBox
+    Friend WithEvents PictureBox4 As System.Windows.Forms.PictureBox
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents Button2 As System.Windows.Forms.Button
+End Class
