@@ -23,55 +23,65 @@ Partial Public Class Form1
     Friend WithEvents PictureBox6 As System.Windows.Forms.PictureBox
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
 
+    Dim apppath As String = AppDomain.CurrentDomain.BaseDirectory
+    Dim ini As New IniSoubor(apppath & "GoldEasyStart.ini")
+    Dim zvolenásekce As Integer = 1
+    Dim NázevPoložky As String
+    Dim cil As String
+    Dim popularita As String
+    Dim obrazek As Image
+    Dim ikona As Image
+    Dim tick As Integer
+
     Private Sub ObrázkySekcí()
         ' Each logo has its own Try, so one missing or unreadable file leaves only that button's
         ' image unchanged.
         Try
-            sBtn1.Image = Image.FromFile(ini.ReadString("LogoSekce", "Sekce01", apppath & "logosekce\def.png"))
+            sBtn1.Image = Image.FromFile(ini.ReadString("LogoSekce", "Sekce01", apppath & "logosekce/def.png"))
         Catch
         End Try
         Try
-            sBtn2.Image = Image.FromFile(ini.ReadString("LogoSekce", "Sekce02", apppath & "logosekce\def.png"))
+            sBtn2.Image = Image.FromFile(ini.ReadString("LogoSekce", "Sekce02", apppath & "logosekce/def.png"))
         Catch
         End Try
         Try
-            sBtn3.Image = Image.FromFile(ini.ReadString("LogoSekce", "Sekce03", apppath & "logosekce\def.png"))
+            sBtn3.Image = Image.FromFile(ini.ReadString("LogoSekce", "Sekce03", apppath & "logosekce/def.png"))
         Catch
         End Try
         Try
-            sBtn4.Image = Image.FromFile(ini.ReadString("LogoSekce", "Sekce04", apppath & "logosekce\def.png"))
+            sBtn4.Image = Image.FromFile(ini.ReadString("LogoSekce", "Sekce04", apppath & "logosekce/def.png"))
         Catch
         End Try
         Try
-            sBtn5.Image = Image.FromFile(ini.ReadString("LogoSekce", "Sekce05", apppath & "logosekce\def.png"))
+            sBtn5.Image = Image.FromFile(ini.ReadString("LogoSekce", "Sekce05", apppath & "logosekce/def.png"))
         Catch
         End Try
         Try
-            sBtn6.Image = Image.FromFile(ini.ReadString("LogoSekce", "Sekce06", apppath & "logosekce\def.png"))
+            sBtn6.Image = Image.FromFile(ini.ReadString("LogoSekce", "Sekce06", apppath & "logosekce/def.png"))
         Catch
         End Try
         Try
-            sBtn7.Image = Image.FromFile(ini.ReadString("LogoSekce", "Sekce07", apppath & "logosekce\def.png"))
+            sBtn7.Image = Image.FromFile(ini.ReadString("LogoSekce", "Sekce07", apppath & "logosekce/def.png"))
         Catch
         End Try
         Try
-            sBtn8.Image = Image.FromFile(ini.ReadString("LogoSekce", "Sekce08", apppath & "logosekce\def.png"))
+            sBtn8.Image = Image.FromFile(ini.ReadString("LogoSekce", "Sekce08", apppath & "logosekce/def.png"))
         Catch
         End Try
         Try
-            sBtn9.Image = Image.FromFile(ini.ReadString("LogoSekce", "Sekce09", apppath & "logosekce\def.png"))
+            sBtn9.Image = Image.FromFile(ini.ReadString("LogoSekce", "Sekce09", apppath & "logosekce/def.png"))
         Catch
         End Try
         Try
-            sBtn10.Image = Image.FromFile(ini.ReadString("LogoSekce", "Sekce10", apppath & "logosekce\def.png"))
+            sBtn10.Image = Image.FromFile(ini.ReadString("LogoSekce", "Sekce10", apppath & "logosekce/def.png"))
         Catch
         End Try
         Try
-            sBtn11.Image = Image.FromFile(ini.ReadString("LogoSekce", "Sekce11", apppath & "logosekce\def.png"))
+            sBtn11.Image = Image.FromFile(ini.ReadString("LogoSekce", "Sekce11", apppath & "logosekce/def.png"))
         Catch
         End Try
         Try
-            sBtn12.Image = Image.FromFile(ini.ReadString("LogoSekce", "Sekce12", apppath & "logosekce\def.png"))
+            sBtn12.Image = Image.FromFile(ini.ReadString("LogoSekce", "Sekce12", apppath & "logosekce/def.png"))
         Catch
         End Try
     End Sub
@@ -152,7 +162,7 @@ Partial Public Class Form1
         NázvyPoložek()
         ' This is a file-name prefix, not a folder. The star images are named <prefix>0.jpg to
         ' <prefix>5.jpg. It must be set before any item is shown, because Zobrazit appends to it.
-        popularita = apppath & "pop\" & ini.ReadString("Global", "Popularity", "star")
+        popularita = apppath & "pop/" & ini.ReadString("Global", "Popularity", "star")
         SkinIcolor()
 
         Label3.Text = ini.ReadString("Global", "Celkem", 0)
@@ -368,4 +378,106 @@ Partial Public Class Form1
         End If
     End Sub
    
+    Private Sub Button21_Click(sender As System.Object, e As System.EventArgs) Handles Button21.Click, PictureBox3.Click
+        Try
+            Process.Start(cil)
+        Catch ex As Exception
+            MsgBox("Položku se nepodařilo spustit: " & ex.Message)
+            Exit Sub
+        End Try
+        ini.WriteString(NázevPoložky, "Sta", ini.ReadInteger(NázevPoložky, "Sta", 0) + 1)
+        ini.WriteString("Global", "Celkem", ini.ReadInteger("Global", "Celkem", 0) + 1)
+        Zobrazit()
+    End Sub
+
+    ''' <summary>
+    ''' Mono raises TabPage.Enter again at every focus change inside the page, which would refill the
+    ''' editor while the user types, so the pages are refreshed when the selected tab changes.
+    ''' </summary>
+    Private Sub TabControl1_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles TabControl1.SelectedIndexChanged
+        If TabControl1.SelectedTab Is TabPage1 Then
+            NázvyPoložek()
+        ElseIf TabControl1.SelectedTab Is TabPage2 Then
+            TextBox2.Text = NázevPoložky
+            TextBox3.Text = ini.ReadString(NázevPoložky, "Cil", "")
+            TextBox4.Text = ini.ReadString(NázevPoložky, "Pic", "")
+        End If
+    End Sub
+
+    Private Sub TextBox2_TextChanged(sender As System.Object, e As System.EventArgs) Handles TextBox2.TextChanged
+        If TextBox2.Text <> "" Then TextBox2.BackColor = Color.PaleGreen Else TextBox2.BackColor = Color.White
+    End Sub
+
+    Private Sub TextBox3_TextChanged(sender As System.Object, e As System.EventArgs) Handles TextBox3.TextChanged
+        If My.Computer.FileSystem.FileExists(TextBox3.Text) Then TextBox3.BackColor = Color.PaleGreen Else TextBox3.BackColor = Color.White
+    End Sub
+
+    ''' <summary>Pozice (1 až 10) v aktuální sekci, která drží dané jméno; "" najde první volnou, 0 znamená žádnou.</summary>
+    Private Function PoziceVSekci(jméno As String) As Integer
+        For i As Integer = 1 To 10
+            If ini.ReadString("JmenoPolžekSekce" & zvolenásekce, "Položka" & i, "") = jméno Then Return i
+        Next
+        Return 0
+    End Function
+
+    Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Button1.Click
+        If TextBox2.Text = "" Then
+            MsgBox("Zadejte název položky.")
+            Exit Sub
+        End If
+        Dim pozice As Integer = PoziceVSekci(TextBox2.Text)
+        If pozice = 0 Then pozice = PoziceVSekci("")
+        If pozice = 0 Then
+            MsgBox("Sekce je plná, nejdřív některou položku odstraňte.")
+            Exit Sub
+        End If
+        ini.WriteString(TextBox2.Text, "Cil", TextBox3.Text)
+        ini.WriteString(TextBox2.Text, "Pic", TextBox4.Text)
+        ini.WriteString("JmenoPolžekSekce" & zvolenásekce, "Položka" & pozice, TextBox2.Text)
+        NázvyPoložek()
+    End Sub
+
+    Private Sub Button2_Click(sender As System.Object, e As System.EventArgs) Handles Button2.Click
+        Dim pozice As Integer = PoziceVSekci(TextBox2.Text)
+        If pozice > 0 Then ini.WriteString("JmenoPolžekSekce" & zvolenásekce, "Položka" & pozice, "")
+        NázvyPoložek()
+    End Sub
+
+    Private Sub Button3_Click(sender As System.Object, e As System.EventArgs) Handles Button3.Click
+        TextBox2.Text = ""
+        TextBox3.Text = ""
+        TextBox4.Text = ""
+        PictureBox4.Image = Nothing
+    End Sub
+
+    Private Sub Button11_Click(sender As System.Object, e As System.EventArgs) Handles Button11.Click
+        Dim vzorky() As TextBox = {TextBox9, TextBox10, TextBox11, TextBox12, TextBox13, TextBox14, TextBox15}
+        Dim dialog As New ColorDialog With {.Color = vzorky(ComboBox1.SelectedIndex).BackColor}
+        If dialog.ShowDialog() = DialogResult.OK Then
+            ini.WriteString("Skin", "cl" & (ComboBox1.SelectedIndex + 1), dialog.Color.ToArgb())
+            SkinIcolor()
+        End If
+    End Sub
+
+    Private Sub Button20_Click(sender As System.Object, e As System.EventArgs) Handles Button20.Click
+        For i As Integer = 1 To 7
+            ini.WriteString("Skin", "cl" & i, If(i = 6, "-16777216", "-1"))
+        Next
+        SkinIcolor()
+    End Sub
+
+    Private Sub Button19_Click(sender As System.Object, e As System.EventArgs) Handles Button19.Click
+        Me.Opacity = NumericUpDown4.Value / 100
+        ini.WriteString("Global", "Opacity", NumericUpDown4.Value)
+    End Sub
+
+    Private Sub Button22_Click(sender As System.Object, e As System.EventArgs) Handles Button22.Click
+        ObrázkySekcí()
+        NázvyPoložek()
+        SkinIcolor()
+    End Sub
+
+    Private Sub Button23_Click(sender As System.Object, e As System.EventArgs) Handles Button23.Click
+        Me.Close()
+    End Sub
 End Class
