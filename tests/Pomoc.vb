@@ -1,16 +1,17 @@
 Imports System.Reflection
 
 Module Pomoc
-    Public ReadOnly Složka As String = Složka_()
+    Public ReadOnly Složka As String = SložkaSOddělovačem()
 
     ' Doména, kterou xunit pod Mono zakládá, má BaseDirectory bez koncového oddělovače; program
     ' (apppath) ho tam čeká, jako když běží sám.
-    Private Function Složka_() As String
+    Private Function SložkaSOddělovačem() As String
         Dim nastavení As AppDomainSetup = GetType(AppDomain).GetProperty("SetupInformationNoCopy",
             BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(AppDomain.CurrentDomain)
         nastavení.ApplicationBase = nastavení.ApplicationBase.TrimEnd("/"c) & "/"
         Return AppDomain.CurrentDomain.BaseDirectory
     End Function
+
     Public ReadOnly Ini As New IniSoubor(Složka & "GoldEasyStart.ini")
 
     ''' <summary>Zapíše INI testu vedle sestavení a otevře Form1 tak, jak ho otevírá program.</summary>
