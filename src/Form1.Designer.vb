@@ -58,6 +58,8 @@ Partial Class Form1
     Friend WithEvents TextBox13 As System.Windows.Forms.TextBox
     Friend WithEvents TextBox14 As System.Windows.Forms.TextBox
     Friend WithEvents TextBox15 As System.Windows.Forms.TextBox
+    ' Vzorky barev cl1 až cl7 v pořadí ComboBox1.
+    Private vzorky() As TextBox
 
     Public Sub New()
         InitializeComponent()
@@ -112,7 +114,7 @@ Partial Class Form1
         Button20 = New Button With {.Bounds = New Rectangle(370, 8, 140, 28), .Text = "Výchozí barvy"}
         TextBox9 = New TextBox : TextBox10 = New TextBox : TextBox11 = New TextBox : TextBox12 = New TextBox
         TextBox13 = New TextBox : TextBox14 = New TextBox : TextBox15 = New TextBox
-        Dim vzorky() As TextBox = {TextBox9, TextBox10, TextBox11, TextBox12, TextBox13, TextBox14, TextBox15}
+        vzorky = {TextBox9, TextBox10, TextBox11, TextBox12, TextBox13, TextBox14, TextBox15}
         Dim barvy() As String = {"Pozadí", "Panel sekcí", "Panel položek", "Počet spuštění", "Popis", "Pozadí nadpisu", "Text nadpisu"}
         For i As Integer = 0 To 6
             vzorky(i).Bounds = New Rectangle(10, 50 + i * 30, 200, 24)

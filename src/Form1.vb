@@ -451,7 +451,6 @@ Partial Public Class Form1
     End Sub
 
     Private Sub Button11_Click(sender As System.Object, e As System.EventArgs) Handles Button11.Click
-        Dim vzorky() As TextBox = {TextBox9, TextBox10, TextBox11, TextBox12, TextBox13, TextBox14, TextBox15}
         Dim dialog As New ColorDialog With {.Color = vzorky(ComboBox1.SelectedIndex).BackColor}
         If dialog.ShowDialog() = DialogResult.OK Then
             ini.WriteString("Skin", "cl" & (ComboBox1.SelectedIndex + 1), dialog.Color.ToArgb())
