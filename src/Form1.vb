@@ -119,16 +119,20 @@ Partial Public Class Form1
         Label1.Text = NázevPoložky
         Label2.Text = ini.ReadString(NázevPoložky, "Hod", "")
         ' The existence check uses an empty default, so a missing Pic key falls through to
-        ' noimg.jpg. Image.FromFile keeps the file open for as long as the image lives.
+        ' noimg.jpg. Image.FromFile keeps the file open for as long as the image lives, so the
+        ' picture shown before is disposed once the new one has replaced it.
+        Dim předchozí As Image = PictureBox2.Image
         If My.Computer.FileSystem.FileExists(ini.ReadString(NázevPoložky, "Pic", "")) Then
             obrazek = Image.FromFile(ini.ReadString(NázevPoložky, "Pic", apppath & "noimg.jpg"))
         Else
             obrazek = Image.FromFile(apppath & "noimg.jpg")
         End If
         PictureBox2.Image = obrazek
+        If předchozí IsNot Nothing Then předchozí.Dispose()
         Try
             iconimage(ini.ReadString(NázevPoložky, "Cil", Nothing))
         Catch
+            ikona = Nothing
         End Try
 
         cil = ini.ReadString(NázevPoložky, "Cil", "")
@@ -143,6 +147,7 @@ Partial Public Class Form1
         ' Label3.Text is compared as a number, so Sta must be numeric. Bands: 0–4 gives 0.jpg, 5–9
         ' gives 1, 10–24 gives 2, 25–49 gives 3, 50–99 gives 4, and 100 or more gives 5. For
         ' example, Sta=30 with the default prefix loads pop\star3.jpg.
+        Dim hvězdy As Image = PictureBox1.Image
         If Label3.Text < 5 Then
             PictureBox1.Image = Image.FromFile(popularita & "0.jpg")
         ElseIf Label3.Text < 10 Then
@@ -156,6 +161,7 @@ Partial Public Class Form1
         ElseIf Label3.Text >= 100 Then
             PictureBox1.Image = Image.FromFile(popularita & "5.jpg")
         End If
+        If hvězdy IsNot Nothing Then hvězdy.Dispose()
     End Sub
     Private Sub Form1_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         ObrázkySekcí()
@@ -223,6 +229,7 @@ Partial Public Class Form1
     Public Function iconimage(path As String) As Image
         Dim ikonaSouboru As System.Drawing.Icon = System.Drawing.Icon.ExtractAssociatedIcon(path)
         Dim obr As Image = ikonaSouboru.ToBitmap()
+        ikonaSouboru.Dispose()
         ikona = obr
         Return obr
     End Function
@@ -332,16 +339,19 @@ Partial Public Class Form1
         Label1.Text = "Gold! EasyStart 6"
         Label3.Text = ini.ReadString("Global", "Celkem", 0)
         TextBox1.Text = ""
+        If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
         PictureBox1.Image = Nothing
         PictureBox3.Image = Nothing
+        Dim předchozí As Image = PictureBox2.Image
         PictureBox2.Image = Image.FromFile(apppath & "noimg.jpg")
+        If předchozí IsNot Nothing Then předchozí.Dispose()
     End Sub
 
     Private Sub TextBox3_DragDrop(sender As System.Object, e As System.Windows.Forms.DragEventArgs) Handles TextBox3.DragDrop
         ' "FileNameW" is the Unicode file-drop format and yields an array of paths. Only the first
-        ' dropped path is used.
+        ' dropped path is used. Dropped text carries no paths and leaves the box as it is.
         Dim soubory As Array = CType(e.Data.GetData("FileNameW", False), Array)
-        TextBox3.Text = CStr(soubory.GetValue(0))
+        If soubory IsNot Nothing Then TextBox3.Text = CStr(soubory.GetValue(0))
     End Sub
 
     Private Sub TextBox3_DragOver(sender As System.Object, e As System.Windows.Forms.DragEventArgs) Handles TextBox3.DragOver
@@ -350,7 +360,7 @@ Partial Public Class Form1
 
     Private Sub TextBox4_DragDrop(sender As System.Object, e As System.Windows.Forms.DragEventArgs) Handles TextBox4.DragDrop
         Dim soubory As Array = CType(e.Data.GetData("FileNameW", False), Array)
-        TextBox4.Text = CStr(soubory.GetValue(0))
+        If soubory IsNot Nothing Then TextBox4.Text = CStr(soubory.GetValue(0))
     End Sub
 
     Private Sub TextBox4_DragOver(sender As System.Object, e As System.Windows.Forms.DragEventArgs) Handles TextBox4.DragOver
@@ -358,9 +368,12 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox4_TextChanged(sender As System.Object, e As System.EventArgs) Handles TextBox4.TextChanged
-        ' On a failed load, the text is cleared. That raises TextChanged again with an empty
-        ' value, which skips loading and leaves the box white.
-        If TextBox4.Text <> "" Then
+        ' Only an existing file is loaded, so a path can be typed; until it names a file, the
+        ' preview stays empty. On a failed load, the text is cleared. That raises TextChanged again
+        ' with an empty value, which skips loading and leaves the box white. The picture shown
+        ' before is disposed once it has been replaced.
+        Dim předchozí As Image = PictureBox4.Image
+        If My.Computer.FileSystem.FileExists(TextBox4.Text) Then
             Try
                 PictureBox4.Image = Image.FromFile(TextBox4.Text)
             Catch ex As Exception
@@ -368,7 +381,10 @@ Partial Public Class Form1
                 TextBox4.Text = ""
                 PictureBox4.Image = Nothing
             End Try
+        Else
+            PictureBox4.Image = Nothing
         End If
+        If předchozí IsNot Nothing Then předchozí.Dispose()
         ' The box turns green only when the path exists as a file. This check runs after any
         ' clearing above, so a path that was rejected shows white.
         If My.Computer.FileSystem.FileExists(TextBox4.Text) Then

@@ -65,6 +65,10 @@ Public Class OknoTesty
         Using okno As Form1 = Otevři(Základ)
             Pusť(okno.TextBox3, "/bin/sh")
             Pusť(okno.TextBox4, obrázek)
+            ' Přetažený text, ne soubory, pole nezmění.
+            Dim text As New DragEventArgs(New DataObject("/bin/ls"), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)
+            Vyvolej(okno.TextBox3, "OnDragDrop", text)
+            Vyvolej(okno.TextBox4, "OnDragDrop", text)
             Assert.Equal("/bin/sh", okno.TextBox3.Text)
             Assert.Equal(obrázek, okno.TextBox4.Text)
             Assert.Equal(7, okno.PictureBox4.Image.Width)
@@ -73,10 +77,13 @@ Public Class OknoTesty
     End Sub
 
     <Fact>
-    Public Sub SouborKterýNeníObrázkemOhlásíChybuAVyprázdníPole()
+    Public Sub JenSouborKterýNeníObrázkemOhlásíChybuAVyprázdníPole()
         Dim text As String = Složka & "neni-obrazek.jpg"
         File.WriteAllText(text, "text")
         Using okno As Form1 = Otevři(Základ)
+            ' Cesta psaná ručně ještě není soubor: bez hlášky, text zůstane.
+            Assert.Null(Hláška(Sub() okno.TextBox4.Text = Složka & "neni-obr"))
+            Assert.Equal(Složka & "neni-obr", okno.TextBox4.Text)
             Dim zpráva As String = Hláška(Sub() Pusť(okno.TextBox4, text))
             Assert.StartsWith("Vyskytla se chyba při otvírání obrázku", zpráva)
             Assert.Equal("", okno.TextBox4.Text)
