@@ -463,7 +463,6 @@ Partial Public Class Form1
         TextBox2.Text = ""
         TextBox3.Text = ""
         TextBox4.Text = ""
-        PictureBox4.Image = Nothing
     End Sub
 
     Private Sub Button11_Click(sender As System.Object, e As System.EventArgs) Handles Button11.Click
