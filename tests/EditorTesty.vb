@@ -1,4 +1,4 @@
-' Úloha 4 (spuštění) a úloha 5 (editor položek na TabPage2).
+' Spuštění položky a editor položek na TabPage2.
 Public Class EditorTesty
     Const Sekce As String =
         "[Global]" & vbLf & "Celkem=7" & vbLf &

@@ -1,4 +1,4 @@
-' Pravidla souboru INI, na kterých stojí všechny úlohy.
+' Pravidla souboru INI, na kterých stojí celý program.
 Public Class IniSouborTesty
     <Fact>
     Public Sub ČteBezOhleduNaVelikostAZapisujeNaSvéMísto()

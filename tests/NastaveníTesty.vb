@@ -1,6 +1,6 @@
 Imports System.Reflection
 
-' Úloha 6: barvy, průhlednost, načtení znovu a konec (TabPage3 až TabPage5).
+' Barvy, průhlednost, načtení znovu a konec (TabPage3 až TabPage5).
 Public Class NastaveníTesty
     Const Nastavení As String =
         "[Global]" & vbLf & "Opacity=100" & vbLf &

@@ -1,6 +1,6 @@
 Imports System.Drawing.Imaging
 
-' Úlohy 1 až 3 a přetažení souborů do editoru.
+' Start, výběr sekce a položky a přetažení souborů do editoru.
 Public Class OknoTesty
     Const Základ As String =
         "[Global]" & vbLf & "Celkem=12" & vbLf & "Opacity=80" & vbLf &
