@@ -115,13 +115,13 @@ Partial Class Form1
         TextBox9 = New TextBox : TextBox10 = New TextBox : TextBox11 = New TextBox : TextBox12 = New TextBox
         TextBox13 = New TextBox : TextBox14 = New TextBox : TextBox15 = New TextBox
         vzorky = {TextBox9, TextBox10, TextBox11, TextBox12, TextBox13, TextBox14, TextBox15}
-        Dim barvy() As String = {"Pozadí", "Panel sekcí", "Panel položek", "Počet spuštění", "Popis", "Pozadí nadpisu", "Text nadpisu"}
+        Dim názvyBarev() As String = {"Pozadí", "Panel sekcí", "Panel položek", "Počet spuštění", "Popis", "Pozadí nadpisu", "Text nadpisu"}
         For i As Integer = 0 To 6
             vzorky(i).Bounds = New Rectangle(10, 50 + i * 30, 200, 24)
             vzorky(i).ReadOnly = True
-            vzorky(i).Text = barvy(i)
+            vzorky(i).Text = názvyBarev(i)
         Next
-        ComboBox1.Items.AddRange(barvy)
+        ComboBox1.Items.AddRange(názvyBarev)
         ComboBox1.SelectedIndex = 0
         TabPage3 = New TabPage("Barvy")
         TabPage3.Controls.AddRange({ComboBox1, Button11, Button20})
