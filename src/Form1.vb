@@ -146,7 +146,7 @@ Partial Public Class Form1
         Label2.Text = ini.ReadString(NázevPoložky, "Hod", "")
         ' Label3.Text is compared as a number, so Sta must be numeric. Bands: 0–4 gives 0.jpg, 5–9
         ' gives 1, 10–24 gives 2, 25–49 gives 3, 50–99 gives 4, and 100 or more gives 5. For
-        ' example, Sta=30 with the default prefix loads pop\star3.jpg.
+        ' example, Sta=30 with the default prefix loads pop/star3.jpg.
         Dim hvězdy As Image = PictureBox1.Image
         If Label3.Text < 5 Then
             PictureBox1.Image = Image.FromFile(popularita & "0.jpg")
