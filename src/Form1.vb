@@ -29,7 +29,6 @@ Partial Public Class Form1
     Dim NázevPoložky As String
     Dim cil As String
     Dim popularita As String
-    Dim obrazek As Image
     Dim ikona As Image
     Dim tick As Integer
 
@@ -123,11 +122,10 @@ Partial Public Class Form1
         ' picture shown before is disposed once the new one has replaced it.
         Dim předchozí As Image = PictureBox2.Image
         If My.Computer.FileSystem.FileExists(ini.ReadString(NázevPoložky, "Pic", "")) Then
-            obrazek = Image.FromFile(ini.ReadString(NázevPoložky, "Pic", apppath & "noimg.jpg"))
+            PictureBox2.Image = Image.FromFile(ini.ReadString(NázevPoložky, "Pic", apppath & "noimg.jpg"))
         Else
-            obrazek = Image.FromFile(apppath & "noimg.jpg")
+            PictureBox2.Image = Image.FromFile(apppath & "noimg.jpg")
         End If
-        PictureBox2.Image = obrazek
         If předchozí IsNot Nothing Then předchozí.Dispose()
         Try
             iconimage(ini.ReadString(NázevPoložky, "Cil", Nothing))
